@@ -295,8 +295,8 @@ Public Class Form1
 
     Private Sub cmdSetTerm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetTerm.Click
         Dim res As Long
-        res = AxcTapi1.PhoneSetHookSwitch(TAPI_Modem.PHONEHOOKSWITCHDEV.HOOKSWITCHDEV_SPEAKER, _
-            TAPI_Modem.PHONEHOOKSWITCHMODE.HOOKSWITCHMODE_MICSPEAKER)
+        res = AxcTapi1.PhoneSetHookSwitch(TAPI_Modem.PHONEHOOKSWITCHDEV.PHONEHOOKSWITCHDEV_SPEAKER, _
+            TAPI_Modem.PHONEHOOKSWITCHMODE.PHONEHOOKSWITCHMODE_MICSPEAKER)
         If res <> 0 Then
             txtResults.Text = txtResults.Text & Now & "::Error PhoneSetHookSwitch:" & AxcTapi1.GetTapiStrError(res) & vbCrLf
         Else
@@ -439,7 +439,7 @@ Public Class Form1
         Dim lid As Long
         ' Takes the wave-in device ID tied to the open line, so recording captures the call's
         ' audio rather than a sound card input.
-        lid = AxcTapi1.lineGetID(TAPI_Modem.DEVICECLASS.DEVICE_WAVEIN)
+        lid = AxcTapi1.lineGetID(TAPI_Modem.DEVICECLASS.WAVEIN)
         Dim nID As Long
         nID = AxcWave1.RecordStart(lid, txtAudioFile.Text, WaveFormat_PCM, 1600)
         If nID <> 0 Then
@@ -493,7 +493,7 @@ Public Class Form1
 
         Dim lid As Long
         ' Takes the wave-out device ID tied to the open line, so the file is played into the call.
-        lid = AxcTapi1.lineGetID(TAPI_Modem.DEVICECLASS.DEVICE_WAVEOUT)
+        lid = AxcTapi1.lineGetID(TAPI_Modem.DEVICECLASS.WAVEOUT)
 
         nID = AxcWave1.PlayStart(txtAudioFile.Text, lid, 8000)
         If nID <> 0 Then

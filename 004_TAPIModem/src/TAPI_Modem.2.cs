@@ -228,6 +228,15 @@ namespace TAPI_Modem
         [DispId(1610809610)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         bool CloseOpenedHandle([In] int lHandle);
+
+        /// <summary>
+        /// The line and phone that the line and phone calls address.
+        /// </summary>
+        [DispId(1745027284)]
+        int LineIndex { [DispId(1745027284)] get; [DispId(1745027284)] [param: In] set; }
+
+        [DispId(1745027283)]
+        int PhoneIndex { [DispId(1745027283)] get; [DispId(1745027283)] [param: In] set; }
     }
 
     /// <summary>
@@ -446,5 +455,29 @@ namespace TAPI_Modem
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809610)]
         public virtual extern bool CloseOpenedHandle([In] int lHandle);
+
+        [DispId(1745027284)]
+        public virtual extern int LineIndex
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [DispId(1745027284)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [DispId(1745027284)]
+            [param: In]
+            set;
+        }
+
+        [DispId(1745027283)]
+        public virtual extern int PhoneIndex
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [DispId(1745027283)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [DispId(1745027283)]
+            [param: In]
+            set;
+        }
     }
 }

@@ -292,47 +292,47 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub AxcTapi1_CallerID(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_CallerIDEvent)
+    Private Sub AxcTapi1_CallerID(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_CallerIDEvent) Handles AxcTapi1.CallerID
         txtResults.Text = txtResults.Text & CStr(Now) & ":Caller name:" & e.callerName & " Caller number:" & e.callerNumber & " in line index: " & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_Connected(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_Connected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.Connected
         txtResults.Text = txtResults.Text & CStr(Now) & ":The call in line index:" & CStr(AxcTapi1.LineIndex) & " is connected" & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_Dialing(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_Dialing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.Dialing
         ' The logged number is the text box contents when the event arrives, which may differ from
         ' the number actually dialed.
         txtResults.Text = txtResults.Text & CStr(Now) & ":Dialing '" & txtPhoneNum.Text & "' in line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_Disconnected(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_Disconnected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.Disconnected
         txtResults.Text = txtResults.Text & CStr(Now) & ":Disconnected call in line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_DoneGenerateDigits(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_DoneGenerateDigits(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.DoneGenerateDigits
         ' The logged digits are the text box contents when the event arrives, not necessarily the
         ' digits that were sent.
         txtResults.Text = txtResults.Text & CStr(Now) & ":Done generate the '" & txtDigitsToGenerate.Text & "' digits in line index" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_Idle(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_Idle(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.Idle
         txtResults.Text = txtResults.Text & CStr(Now) & ":Idel call in line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_IncomingCall(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AxcTapi1_IncomingCall(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxcTapi1.IncomingCall
         txtResults.Text = txtResults.Text & CStr(Now) & ":Incoming call in line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_MonitorDigit(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_MonitorDigitEvent)
+    Private Sub AxcTapi1_MonitorDigit(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_MonitorDigitEvent) Handles AxcTapi1.MonitorDigit
         txtResults.Text = txtResults.Text & CStr(Now) & ":Digit:" & e.digit & " Line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_ProcNumber(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_ProcNumberEvent)
+    Private Sub AxcTapi1_ProcNumber(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_ProcNumberEvent) Handles AxcTapi1.ProcNumber
         txtResults.Text = txtResults.Text & CStr(Now) & CStr(AxcTapi1.LineIndex) & " From process number" & CStr(e.procNumber) & CStr(e.resultNumber) & vbNewLine
     End Sub
 
-    Private Sub AxcTapi1_Ring(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_RingEvent)
+    Private Sub AxcTapi1_Ring(ByVal sender As System.Object, ByVal e As AxTAPI_Modem.__cTapi_RingEvent) Handles AxcTapi1.Ring
         txtResults.Text = txtResults.Text & CStr(Now) & ":Ring:" & CStr(e.ringNumber) & "  Line index:" & CStr(AxcTapi1.LineIndex) & vbNewLine
     End Sub
 
