@@ -166,10 +166,14 @@ namespace ActiveXStubs
             sinks.Remove(sink);
         }
 
-        /// <summary>An omitted key or the trial key starts the component; any other is refused.</summary>
+        /// <summary>
+        /// An omitted key or the trial key starts the component; any other is refused. A key the
+        /// wrappers omit through reflection arrives as Missing.Value, as COM would pass it.
+        /// </summary>
         protected bool TakeKey(string key)
         {
-            Licensed = key == null || key == TrialKey;
+            object given = key;
+            Licensed = given == null || given is System.Reflection.Missing || key == TrialKey;
             return Licensed;
         }
 

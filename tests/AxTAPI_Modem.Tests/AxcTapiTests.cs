@@ -24,6 +24,25 @@ namespace AxTAPI_Modem.Tests
         }
 
         [Fact]
+        public void OnlyAnOmittedKeyOrTheTrialKeyStartsTheComponent()
+        {
+            using (AxcTapi tapi = new AxcTapi())
+            {
+                ((ISupportInitialize)tapi).BeginInit();
+                ((ISupportInitialize)tapi).EndInit();
+                Assert.NotEqual(0, tapi.LineInitialize());
+                Assert.NotEqual(0, tapi.Init("ABCD-1234"));
+                Assert.Equal(tapi.Init("ABCD-1234"), tapi.LineInitialize());
+                Assert.Contains("LINEERR_NOTREGISTERED", tapi.GetTapiStrError(tapi.LineInitialize()));
+                Assert.Equal(0, tapi.Init());
+                Assert.Equal(0, tapi.LineInitialize());
+                Assert.Equal(2, tapi.NumOfLines());
+                Assert.Equal(0, tapi.DeInit());
+                Assert.NotEqual(0, tapi.NumOfLines());
+            }
+        }
+
+        [Fact]
         public void EventsReachTheHandlerWithTheControlAsSender()
         {
             using (AxcTapi tapi = new AxcTapi())
