@@ -243,7 +243,7 @@ namespace ActiveXStubs
         }
 
         /// <summary>Reads a wave file's format and data length; 0, or the error for a missing or bad file.</summary>
-        private static int ReadHeader(string file, out WaveFormat format, out long dataBytes)
+        internal static int ReadHeader(string file, out WaveFormat format, out long dataBytes)
         {
             format = new WaveFormat();
             dataBytes = 0;
