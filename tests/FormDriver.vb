@@ -30,6 +30,25 @@ Public Module FormDriver
         Return done()
     End Function
 
+    Public Function Tapi(ByVal form As Form) As AxTAPI_Modem.AxcTapi
+        Return Find(Of AxTAPI_Modem.AxcTapi)(form, "AxcTapi1")
+    End Function
+
+    ''' <summary>Opens the selected line and makes a call until it is connected.</summary>
+    Public Sub Connect(ByVal form As Form)
+        Click(form, "cmdOn")
+        Find(Of TextBox)(form, "txtPhoneNum").Text = "5550100"
+        Click(form, "cmdDial")
+        Assert.True(WaitFor(form, "is connected"))
+    End Sub
+
+    ''' <summary>Takes back the telephony stand-in's settings a test made.</summary>
+    Public Sub ClearTapiSettings()
+        Environment.SetEnvironmentVariable("TAPI_CALLER", Nothing)
+        Environment.SetEnvironmentVariable("TAPI_FAR_DIGITS", Nothing)
+        Environment.SetEnvironmentVariable("TAPI_LOCATION", Nothing)
+    End Sub
+
     ''' <summary>Clicks a button that opens a modal dialog, closes the dialog and gives its caption and texts.</summary>
     Public Function ClickThroughDialog(ByVal form As Form, ByVal name As String) As String
         Dim seen As String = Nothing

@@ -19,23 +19,8 @@ Public Class Form1Tests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Close()
-        Environment.SetEnvironmentVariable("TAPI_CALLER", Nothing)
-        Environment.SetEnvironmentVariable("TAPI_FAR_DIGITS", Nothing)
-        Environment.SetEnvironmentVariable("TAPI_LOCATION", Nothing)
+        ClearTapiSettings()
         If IO.File.Exists(file) Then IO.File.Delete(file)
-    End Sub
-
-    Private ReadOnly Property Tapi As AxTAPI_Modem.AxcTapi
-        Get
-            Return Find(Of AxTAPI_Modem.AxcTapi)(form, "AxcTapi1")
-        End Get
-    End Property
-
-    Private Sub Connect()
-        Click(form, "cmdOn")
-        Find(Of TextBox)(form, "txtPhoneNum").Text = "5550100"
-        Click(form, "cmdDial")
-        Assert.True(WaitFor(form, "is connected"))
     End Sub
 
     ''' <summary>Records for about ms milliseconds of the call's input, and gives the data bytes written.</summary>
@@ -54,7 +39,7 @@ Public Class Form1Tests
         Assert.Contains(": MeterIn=True." & vbCrLf, Log(form))
         Assert.Contains(": PreScreenOpen." & vbCrLf, Log(form))
         Assert.False(Find(Of Button)(form, "cmdRecord").Enabled)
-        Connect()
+        Connect(form)
         Assert.True(Find(Of Button)(form, "cmdRecord").Enabled)
         Click(form, "cmdDrop")
         Assert.True(WaitFor(form, ":Idel call"))
@@ -112,7 +97,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub MeterAndPreScreenTurnOffAndOn()
-        Connect()
+        Connect(form)
         Find(Of CheckBox)(form, "chkMeterIn").Checked = False
         Assert.Contains(": MeterIn=False.", Log(form))
         Find(Of CheckBox)(form, "chkPreScreen").Checked = False
@@ -123,7 +108,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub RecordWritesTheCallsAudioAndMetersIt()
-        Connect()
+        Connect(form)
         Find(Of TextBox)(form, "txtAudioFile").Text = Path.Combine(file, "no-folder.wav")
         Click(form, "cmdRecord")
         Assert.Contains(": Error RecordStart .MMIOERR_CANNOTOPEN", Log(form))
@@ -141,7 +126,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub CutSilenceDropsTheQuietEnd()
-        Connect()
+        Connect(form)
         Find(Of CheckBox)(form, "chkCutSilence").Checked = True
         Dim bytes As Long = Record(1500)
         Assert.Contains(": CutSilence=True, Val=20.", Log(form))
@@ -150,7 +135,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub PauseRecordStopsTheFileGrowing()
-        Connect()
+        Connect(form)
         Click(form, "cmdRecord")
         Click(form, "cmdPauseIn")
         Assert.Contains(": RecordPause.", Log(form))
@@ -164,7 +149,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub PlayIntoTheCallMovesTheSliderAndEnds()
-        Connect()
+        Connect(form)
         Record(2200)
         Click(form, "cmdPlay")
         Assert.Contains(": PlayeStart Success.", Log(form))
@@ -189,7 +174,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub PlayAndFileDetailsWithAMissingFileShowTheMessage()
-        Connect()
+        Connect(form)
         Dim before As String = Log(form)
         Assert.NotNull(ClickThroughDialog(form, "cmdPlay"))
         Assert.NotNull(ClickThroughDialog(form, "cmdFileDetails"))
@@ -198,8 +183,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ClosingTheFormShutsDownAndDeinits()
-        Dim tapi As AxTAPI_Modem.AxcTapi = Me.Tapi
-        Connect()
+        Dim tapi As AxTAPI_Modem.AxcTapi = FormDriver.Tapi(form)
+        Connect(form)
         Click(form, "cmdRecord")
         form.Close()
         Assert.True(form.IsDisposed)

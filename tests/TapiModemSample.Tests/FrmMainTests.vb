@@ -16,22 +16,7 @@ Public Class FrmMainTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Close()
-        Environment.SetEnvironmentVariable("TAPI_CALLER", Nothing)
-        Environment.SetEnvironmentVariable("TAPI_FAR_DIGITS", Nothing)
-        Environment.SetEnvironmentVariable("TAPI_LOCATION", Nothing)
-    End Sub
-
-    Private ReadOnly Property Tapi As AxTAPI_Modem.AxcTapi
-        Get
-            Return Find(Of AxTAPI_Modem.AxcTapi)(form, "AxcTapi1")
-        End Get
-    End Property
-
-    Private Sub Connect()
-        Click(form, "cmdOn")
-        Find(Of TextBox)(form, "txtPhoneNum").Text = "5550100"
-        Click(form, "cmdDial")
-        Assert.True(WaitFor(form, "is connected"))
+        ClearTapiSettings()
     End Sub
 
     <Fact>
@@ -46,11 +31,11 @@ Public Class FrmMainTests
     Public Sub OnOpensTheLineAndOffClosesAndShutsDown()
         Click(form, "cmdOn")
         Assert.Contains("LineOpen Stand-in Voice Modem success.", Log(form))
-        Assert.True(Tapi.IsLineOpen())
+        Assert.True(Tapi(form).IsLineOpen())
         Click(form, "cmdOff")
         Assert.Contains("Close Stand-in Voice Modem is success.", Log(form))
         Assert.Contains("Shutdown Stand-in Voice Modem is success.", Log(form))
-        Assert.Equal(0, Tapi.NumOfLines())
+        Assert.Equal(0, Tapi(form).NumOfLines())
         Click(form, "cmdOff")
         Assert.Contains("LineClose Error:Stand-in Voice Modem (LINEERR_INVALLINEHANDLE", Log(form))
         Assert.Contains("LineShutdown Error:Stand-in Voice Modem (LINEERR_UNINITIALIZED", Log(form))
@@ -61,7 +46,7 @@ Public Class FrmMainTests
         Find(Of ComboBox)(form, "Combo1").SelectedIndex = 1
         Click(form, "cmdOn")
         Assert.Contains("Error open:Stand-in Data Modem (LINEERR_INVALMEDIAMODE", Log(form))
-        Assert.False(Tapi.IsLineOpen())
+        Assert.False(Tapi(form).IsLineOpen())
     End Sub
 
     <Fact>
@@ -93,11 +78,11 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub MakeCallDialsConnectsAndCompletesTheRequest()
-        Connect()
+        Connect(form)
         Assert.StartsWith("LineMakeCall to 5550100  in:Stand-in Voice Modem", Log(form))
         Assert.Contains(":Dialing '5550100' in line index:0", Log(form))
         Assert.True(WaitFor(form, "0 From process number10"))
-        Assert.True(Tapi.LineIsConnected())
+        Assert.True(Tapi(form).LineIsConnected())
     End Sub
 
     <Fact>
@@ -126,7 +111,7 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub DropDisconnectsTheCall()
-        Connect()
+        Connect(form)
         Click(form, "cmdDrop")
         Assert.Contains("LineDrop:Success.", Log(form))
         Assert.True(WaitFor(form, ":Idel call in line index:0"))
@@ -140,10 +125,10 @@ Public Class FrmMainTests
         Click(form, "cmdOn")
         Click(form, "cmdHold")
         Assert.Contains("LineHold Error:LINEERR_INVALCALLHANDLE", Log(form))
-        Connect()
+        Connect(form)
         Click(form, "cmdHold")
         Assert.Contains("::LineHold:Success.", Log(form))
-        Assert.False(Tapi.LineIsConnected())
+        Assert.False(Tapi(form).LineIsConnected())
         Click(form, "cmdLineUnhold")
         Assert.Contains("::LineUnhold:Success.", Log(form))
         Click(form, "cmdLineUnhold")
@@ -153,7 +138,7 @@ Public Class FrmMainTests
     <Fact>
     Public Sub MonitorDigitLogsTheFarEndsDigits()
         Environment.SetEnvironmentVariable("TAPI_FAR_DIGITS", "12#")
-        Connect()
+        Connect(form)
         Click(form, "cmdMonitorDigit")
         Assert.Contains("LineMonitorDigits:Success.", Log(form))
         Assert.True(WaitFor(form, ":Digit:# Line index:0"))
@@ -163,7 +148,7 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub GenerateDigitsSendsThemAndReportsDone()
-        Connect()
+        Connect(form)
         Find(Of TextBox)(form, "txtDigitsToGenerate").Text = "123*#"
         Click(form, "cmdGenerateDigits")
         Assert.Contains("Generate Digits 123*# is success.", Log(form))
@@ -178,7 +163,7 @@ Public Class FrmMainTests
         Click(form, "cmdOn")
         Click(form, "cmdHandOff")
         Assert.Contains("LineHandoff Error: LINEERR_INVALCALLHANDLE", Log(form))
-        Connect()
+        Connect(form)
         Click(form, "cmdHandOff")
         Assert.Contains("::LineHandoff to Your Application.exe", Log(form))
         Click(form, "cmdPrivilege")
@@ -196,8 +181,8 @@ Public Class FrmMainTests
             Click(form, "cmdID")
         Next
         Assert.Contains("WAVEINOUT: 1" & vbNewLine & "WAVEIN: 1" & vbNewLine & "WAVEOUT: 1" & vbNewLine & "COMMDATA: 256", Log(form))
-        Assert.True(Tapi.CloseOpenedHandle(256))
-        Assert.False(Tapi.CloseOpenedHandle(256))
+        Assert.True(Tapi(form).CloseOpenedHandle(256))
+        Assert.False(Tapi(form).CloseOpenedHandle(256))
     End Sub
 
     <Fact>
@@ -205,7 +190,7 @@ Public Class FrmMainTests
         Click(form, "cmdOpenPhone")
         Assert.Contains("Cannot open Stand-in Voice Modem as a phone device(PHONEERR_UNINITIALIZED", Log(form))
         Assert.NotNull(ClickThroughDialog(form, "cmdNumOfPhones"))
-        Assert.Equal(1, Tapi.NumOfPhones())
+        Assert.Equal(1, Tapi(form).NumOfPhones())
         Click(form, "cmdSetTerm")
         Assert.Contains("Error PhoneSetHookSwitch:PHONEERR_INVALPHONEHANDLE", Log(form))
         Click(form, "cmdOpenPhone")
@@ -214,13 +199,13 @@ Public Class FrmMainTests
         Assert.Contains("::PhoneSetHookSwitch Stand-in Voice Modem", Log(form))
         Click(form, "cmdClosePhone")
         Assert.Contains("::Close Stand-in Voice Modem as a phone device", Log(form))
-        Assert.False(Tapi.IsPhoneOpen())
+        Assert.False(Tapi(form).IsPhoneOpen())
     End Sub
 
     <Fact>
     Public Sub ClosingTheFormShutsDownAndDeinits()
-        Dim tapi As AxTAPI_Modem.AxcTapi = Me.Tapi
-        Connect()
+        Dim tapi As AxTAPI_Modem.AxcTapi = FormDriver.Tapi(form)
+        Connect(form)
         ClickThroughDialog(form, "cmdNumOfPhones")
         Click(form, "cmdOpenPhone")
         form.Close()
