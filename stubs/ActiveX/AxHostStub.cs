@@ -106,13 +106,7 @@ namespace ActiveXStubs
             public InvalidActiveXStateException(string name, ActiveXInvokeKind kind)
                 : base("The ActiveX control is not ready for " + kind + " " + name + ".")
             {
-                Name = name;
-                Kind = kind;
             }
-
-            public string Name { get; }
-
-            public ActiveXInvokeKind Kind { get; }
         }
 
         /// <summary>Registers a sink with a component's connection point until Disconnect.</summary>
