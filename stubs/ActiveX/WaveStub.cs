@@ -106,11 +106,11 @@ namespace ActiveXStubs
             return true;
         }
 
-        private void Every(Run run, Func<bool> tick)
+        private void Every(Func<bool> tick)
         {
             After(TickMs, () =>
             {
-                if (tick()) Every(run, tick);
+                if (tick()) Every(tick);
             });
         }
 
@@ -131,7 +131,7 @@ namespace ActiveXStubs
             Run run = recording = new Run { Format = InputFormat, Device = DeviceIndex };
             WriteHeader(recordFile, run.Format, 0);
             run.Clock.Start();
-            Every(run, () =>
+            Every(() =>
             {
                 if (recording != run) return false;
                 RecordDue(run);
@@ -321,7 +321,7 @@ namespace ActiveXStubs
             if (error != 0) return error;
             Run run = playing = new Run { Format = format, Bytes = dataBytes, Device = DeviceIndex };
             run.Clock.Start();
-            Every(run, () =>
+            Every(() =>
             {
                 if (playing != run) return false;
                 if (run.Due < run.Bytes) return true;
