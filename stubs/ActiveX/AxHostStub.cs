@@ -200,6 +200,15 @@ namespace ActiveXStubs
             timer.Start();
         }
 
+        /// <summary>Runs tick every ms milliseconds on the UI thread for as long as it returns true.</summary>
+        protected void Every(int ms, Func<bool> tick)
+        {
+            After(ms, () =>
+            {
+                if (tick()) Every(ms, tick);
+            });
+        }
+
         public virtual void Dispose()
         {
             foreach (Timer timer in timers.ToList())

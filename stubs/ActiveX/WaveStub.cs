@@ -106,14 +106,6 @@ namespace ActiveXStubs
             return true;
         }
 
-        private void Every(Func<bool> tick)
-        {
-            After(TickMs, () =>
-            {
-                if (tick()) Every(tick);
-            });
-        }
-
         public int RecordStart(int DeviceIndex, string sFileName, ref WaveFormat InputFormat, ref int BufferSize)
         {
             if (!Licensed) return MMSYSERR_NOTENABLED;
@@ -131,7 +123,7 @@ namespace ActiveXStubs
             Run run = recording = new Run { Format = InputFormat, Device = DeviceIndex };
             WriteHeader(recordFile, run.Format, 0);
             run.Clock.Start();
-            Every(() =>
+            Every(TickMs, () =>
             {
                 if (recording != run) return false;
                 RecordDue(run);
@@ -321,7 +313,7 @@ namespace ActiveXStubs
             if (error != 0) return error;
             Run run = playing = new Run { Format = format, Bytes = dataBytes, Device = DeviceIndex };
             run.Clock.Start();
-            Every(() =>
+            Every(TickMs, () =>
             {
                 if (playing != run) return false;
                 if (run.Due < run.Bytes) return true;

@@ -298,21 +298,16 @@ namespace ActiveXStubs
             List<int[]> words = Words(sText);
             int spoken = 0;
             After(1, () => Fire<__cWaveTTS>(s => s.Start()));
-            Action tick = null;
-            tick = () =>
+            Every(50, () =>
             {
-                if (speech != clock) return;
+                if (speech != clock) return false;
                 double at = clock.Elapsed.TotalSeconds;
                 while (spoken < words.Count && seconds * words[spoken][0] / sText.Length <= at) FireWord(words[spoken++]);
-                if (at < seconds)
-                {
-                    After(50, tick);
-                    return;
-                }
+                if (at < seconds) return true;
                 speech = null;
                 Fire<__cWaveTTS>(s => s.Done());
-            };
-            After(50, tick);
+                return false;
+            });
             return 0;
         }
 
