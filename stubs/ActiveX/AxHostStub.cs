@@ -160,6 +160,13 @@ namespace ActiveXStubs
             sinks.Remove(sink);
         }
 
+        /// <summary>The text of an error code from a component's table.</summary>
+        protected static string ErrorText(Dictionary<int, string> texts, int code)
+        {
+            string text;
+            return texts.TryGetValue(code, out text) ? text : "Unknown error " + code + ".";
+        }
+
         /// <summary>
         /// An omitted key or the trial key starts the component; any other is refused. A key the
         /// wrappers omit through reflection arrives as Missing.Value, as COM would pass it.

@@ -106,8 +106,7 @@ namespace ActiveXStubs
 
         public string GetTapiStrError(int ErrorNumber)
         {
-            string text;
-            return ErrorTexts.TryGetValue(ErrorNumber, out text) ? text : "Unknown error " + ErrorNumber + ".";
+            return ErrorText(ErrorTexts, ErrorNumber);
         }
 
         public string GetCountryCode()

@@ -80,8 +80,7 @@ namespace ActiveXStubs
 
         public string WaveOutErrText(int lErrNum)
         {
-            string text;
-            return ErrorTexts.TryGetValue(lErrNum, out text) ? text : "Unknown error " + lErrNum + ".";
+            return ErrorText(ErrorTexts, lErrNum);
         }
 
         public string WaveInErrText(int ErrNum)
