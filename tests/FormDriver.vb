@@ -47,6 +47,7 @@ Public Module FormDriver
         Environment.SetEnvironmentVariable("TAPI_CALLER", Nothing)
         Environment.SetEnvironmentVariable("TAPI_FAR_DIGITS", Nothing)
         Environment.SetEnvironmentVariable("TAPI_LOCATION", Nothing)
+        Environment.SetEnvironmentVariable("TAPI_LINES", Nothing)
     End Sub
 
     ''' <summary>Clicks a button that opens a modal dialog, closes the dialog and gives its caption and texts.</summary>

@@ -2,7 +2,8 @@
 // what stands behind it: the modems and the telephone network. Line 0 is a voice modem with one
 // phone, line 1 a data modem. Settings (environment): TAPI_CALLER="Name,Number" rings a line opened
 // with owner privilege, TAPI_FAR_DIGITS are pressed by the far end of a connected call,
-// TAPI_LOCATION="country,city" is the location.
+// TAPI_LOCATION="country,city" is the location, TAPI_LINES is how many of the two lines the machine
+// has.
 namespace ActiveXStubs
 {
     using System;
@@ -104,6 +105,9 @@ namespace ActiveXStubs
 
         private Line OpenLine => Lines[open];
 
+        /// <summary>The lines this machine has: the first TAPI_LINES of them, all when unset.</summary>
+        private static int LineCount => int.TryParse(Environment.GetEnvironmentVariable("TAPI_LINES"), out int n) && n >= 0 && n < Lines.Length ? n : Lines.Length;
+
         public string GetTapiStrError(int ErrorNumber)
         {
             return ErrorText(ErrorTexts, ErrorNumber);
@@ -142,7 +146,7 @@ namespace ActiveXStubs
         public int NumOfLines()
         {
             if (!Licensed) return LINEERR_NOTREGISTERED;
-            return linesUp ? Lines.Length : 0;
+            return linesUp ? LineCount : 0;
         }
 
         public int LineInitialize()
@@ -170,7 +174,7 @@ namespace ActiveXStubs
         {
             if (!Licensed) return LINEERR_NOTREGISTERED;
             if (!linesUp) return LINEERR_UNINITIALIZED;
-            if (LineIndex < 0 || LineIndex >= Lines.Length) return LINEERR_BADDEVICEID;
+            if (LineIndex < 0 || LineIndex >= LineCount) return LINEERR_BADDEVICEID;
             if (open >= 0) return LINEERR_ALLOCATED;
             if (Array.IndexOf(new[] { 1, 2, 4 }, CallPrivilege) < 0) return LINEERR_INVALCALLPRIVILEGE;
             if (MediaMode == 0 || (MediaMode & ~(int)Lines[LineIndex].Media) != 0) return LINEERR_INVALMEDIAMODE;
@@ -361,7 +365,7 @@ namespace ActiveXStubs
         {
             if (!Licensed) return LINEERR_NOTREGISTERED;
             if (!linesUp) return LINEERR_UNINITIALIZED;
-            return LineIndex < 0 || LineIndex >= Lines.Length ? LINEERR_BADDEVICEID : 0;
+            return LineIndex < 0 || LineIndex >= LineCount ? LINEERR_BADDEVICEID : 0;
         }
 
         private static short VbBool(bool value)
@@ -484,7 +488,7 @@ namespace ActiveXStubs
         public int LineConfigDialog(int LineIndex)
         {
             if (!Licensed) return LINEERR_NOTREGISTERED;
-            if (LineIndex < 0 || LineIndex >= Lines.Length) return LINEERR_BADDEVICEID;
+            if (LineIndex < 0 || LineIndex >= LineCount) return LINEERR_BADDEVICEID;
             ShowDialog("Configure " + Lines[LineIndex].Name, "Stand-in configuration of " + Lines[LineIndex].Name + ": nothing to set.");
             return 0;
         }
