@@ -59,7 +59,7 @@ Public Class Form1
             DevName = udtLineDevCap.DeviceName
             Combo1.Items.Add(DevName)
         Next
-        Combo1.SelectedIndex = 0
+        If Combo1.Items.Count > 0 Then Combo1.SelectedIndex = 0
         'Init wave
         AxcWave1.Init("Trial Mode.")
         AddHandler tmSlider.Elapsed, AddressOf TimerFired
@@ -127,17 +127,24 @@ Public Class Form1
     End Sub
 
 
+    ''' <summary>
+    ''' Set when cmdOff_Click has shut TAPI down, so that cmdOn_Click initializes it again before it
+    ''' opens a line.
+    ''' </summary>
+    Dim bTapiShutdown As Boolean
+
     Private Sub cmdOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOn.Click
         AxcTapi1.LineIndex = Combo1.SelectedIndex
         Dim res As Long
+        If bTapiShutdown AndAlso AxcTapi1.LineInitialize() = 0 Then bTapiShutdown = False
         ' Owner privilege makes this application the owner of automated-voice calls on the line,
         ' which answering and dropping them requires.
         res = AxcTapi1.LineOpen(TAPI_Modem.LINECALLPRIVILEGE.LINECALLPRIVILEGE_OWNER, _
             TAPI_Modem.LINEMEDIAMODE.LINEMEDIAMODE_AUTOMATEDVOICE)
         If res <> 0 Then
-            txtResults.Text = txtResults.Text & Now & ":Error open:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
+            txtResults.Text = txtResults.Text & Now & ":Error open:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
-            txtResults.Text = txtResults.Text & Now & ":LineOpen " & Combo1.Items(Combo1.SelectedIndex) & " success." & vbCrLf
+            txtResults.Text = txtResults.Text & Now & ":LineOpen " & Combo1.Text & " success." & vbCrLf
         End If
 
     End Sub
@@ -147,20 +154,20 @@ Public Class Form1
         Dim res As Long
         res = AxcTapi1.LineClose()
         If res <> 0 Then
-            txtResults.Text = txtResults.Text & Now & ":LineClose Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
+            txtResults.Text = txtResults.Text & Now & ":LineClose Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
 
-            txtResults.Text = txtResults.Text & Now & ":Close " & Combo1.Items(Combo1.SelectedIndex) & " is success." & vbCrLf
+            txtResults.Text = txtResults.Text & Now & ":Close " & Combo1.Text & " is success." & vbCrLf
         End If
 
         ' LineShutdown runs even when LineClose fails, so each OFF click ends the TAPI session.
-        ' Only Form1_Load calls LineInitialize.
+        ' The next ON click calls LineInitialize again.
         res = AxcTapi1.LineShutdown()
         If res <> 0 Then
-            txtResults.Text = txtResults.Text & Now & ":LineShutdown Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
+            txtResults.Text = txtResults.Text & Now & ":LineShutdown Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
-
-            txtResults.Text = txtResults.Text & Now & ":Shutdown " & Combo1.Items(Combo1.SelectedIndex) & " is success." & vbCrLf
+            bTapiShutdown = True
+            txtResults.Text = txtResults.Text & Now & ":Shutdown " & Combo1.Text & " is success." & vbCrLf
         End If
 
     End Sub
@@ -207,7 +214,7 @@ Public Class Form1
         ' TAPI request functions return a positive request ID on success and a negative error code
         ' on failure, so only a negative result counts as an error here.
         If res < 0 Then
-            txtResults.Text = txtResults.Text & Now & "::LineAnswer Error:" & Combo1.Items(Combo1.SelectedIndex) & _
+            txtResults.Text = txtResults.Text & Now & "::LineAnswer Error:" & Combo1.Text & _
             " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
             txtResults.Text = txtResults.Text & Now & "::LineAnswer:Success." & vbCrLf
@@ -242,10 +249,9 @@ Public Class Form1
 
         Dim res As Long
         res = AxcTapi1.LineMakeCall(txtPhoneNum.Text)
-        ' Only a positive result counts as success, as with LineDrop. On success the log is
-        ' replaced rather than appended to.
+        ' Only a positive result counts as success, as with LineDrop.
         If res > 0 Then
-            txtResults.Text = "LineMakeCall to " & txtPhoneNum.Text & "  in:" & Combo1.Items(Combo1.SelectedIndex) & vbCrLf
+            txtResults.Text = txtResults.Text & "LineMakeCall to " & txtPhoneNum.Text & "  in:" & Combo1.Text & vbCrLf
         Else
             txtResults.Text = txtResults.Text & Now & "::Make a call to : " & txtPhoneNum.Text & " error (" & _
             AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
@@ -257,7 +263,7 @@ Public Class Form1
         Dim res As Long
         res = AxcTapi1.LineGenerateDigits(txtDigitsToGenerate.Text)
         If res <> 0 Then
-            txtResults.Text = txtResults.Text & Now & "::Generate Digits Error:" & Combo1.Items(Combo1.SelectedIndex) & _
+            txtResults.Text = txtResults.Text & Now & "::Generate Digits Error:" & Combo1.Text & _
             " (" & AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
             txtResults.Text = txtResults.Text & Now & "::Generate Digits " & txtDigitsToGenerate.Text & " is success." & vbCrLf
@@ -275,10 +281,10 @@ Public Class Form1
         AxcTapi1.PhoneIndex = Combo1.SelectedIndex
         res = AxcTapi1.PhoneOpen()
         If res <> 0 Then
-            txtResults.Text = txtResults.Text & Now & "::Cannot open " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device(" & _
+            txtResults.Text = txtResults.Text & Now & "::Cannot open " & Combo1.Text & " as a phone device(" & _
             AxcTapi1.GetTapiStrError(res) & ")" & vbCrLf
         Else
-            txtResults.Text = txtResults.Text & Now & "::Open " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device success." & vbCrLf
+            txtResults.Text = txtResults.Text & Now & "::Open " & Combo1.Text & " as a phone device success." & vbCrLf
         End If
 
     End Sub
@@ -289,7 +295,7 @@ Public Class Form1
         If res <> 0 Then
             txtResults.Text = txtResults.Text & AxcTapi1.GetTapiStrError(res) & vbCrLf
         Else
-            txtResults.Text = txtResults.Text & Now & "::Close " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device" & vbCrLf
+            txtResults.Text = txtResults.Text & Now & "::Close " & Combo1.Text & " as a phone device" & vbCrLf
         End If
     End Sub
 
@@ -300,7 +306,7 @@ Public Class Form1
         If res <> 0 Then
             txtResults.Text = txtResults.Text & Now & "::Error PhoneSetHookSwitch:" & AxcTapi1.GetTapiStrError(res) & vbCrLf
         Else
-            txtResults.Text = txtResults.Text & Now & "::PhoneSetHookSwitch " & Combo1.Items(Combo1.SelectedIndex) & vbCrLf
+            txtResults.Text = txtResults.Text & Now & "::PhoneSetHookSwitch " & Combo1.Text & vbCrLf
         End If
 
     End Sub
@@ -418,6 +424,8 @@ Public Class Form1
             AxcWave1.CutSilence = True
             AxcWave1.CutSilenceVal = 20
             txtResults.Text = txtResults.Text & Now & ": CutSilence=True, Val=20." & vbCrLf
+        Else
+            AxcWave1.CutSilence = False
         End If
         If chkMeterIn.Checked Then
             AxcWave1.MeterIn = True
@@ -521,7 +529,7 @@ Public Class Form1
         ' The timer is stopped and the slider reset whatever PlayStop returned.
         tmSlider.Enabled = False
         cSlider1.Value = 0
-        txtResults.Text = txtResults.Text & Now & ": PlayStop Success." & vbCrLf
+        If nID = 0 Then txtResults.Text = txtResults.Text & Now & ": PlayStop Success." & vbCrLf
     End Sub
 
     Private Sub cmdPauseOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPauseOut.Click

@@ -44,6 +44,14 @@ Public Class Form1Tests
         Click(form, "cmdDrop")
         Assert.True(WaitFor(form, ":Idel call"))
         Assert.False(Find(Of Button)(form, "cmdPlay").Enabled)
+        Environment.SetEnvironmentVariable("TAPI_LINES", "0")
+        Using noLines As New Audio_TAPI_Sample.Form1()
+            noLines.Show()
+            Assert.Equal(-1, Find(Of ComboBox)(noLines, "Combo1").SelectedIndex)
+            Assert.Contains(": PreScreenOpen.", Log(noLines))
+            Click(noLines, "cmdOn")
+            Assert.Contains(":Error open: (LINEERR_BADDEVICEID", Log(noLines))
+        End Using
     End Sub
 
     <Fact>
@@ -54,7 +62,7 @@ Public Class Form1Tests
         Assert.Contains("Shutdown Stand-in Voice Modem is success.", Log(form))
         Find(Of ComboBox)(form, "Combo1").SelectedIndex = 1
         Click(form, "cmdOn")
-        Assert.Contains("Error open:Stand-in Data Modem (LINEERR_UNINITIALIZED", Log(form))
+        Assert.Contains("Error open:Stand-in Data Modem (LINEERR_INVALMEDIAMODE", Log(form))
     End Sub
 
     <Fact>
@@ -131,6 +139,8 @@ Public Class Form1Tests
         Dim bytes As Long = Record(1500)
         Assert.Contains(": CutSilence=True, Val=20.", Log(form))
         Assert.InRange(bytes, 15000, 16000)
+        Find(Of CheckBox)(form, "chkCutSilence").Checked = False
+        Assert.InRange(Record(1500), 20000, 32000)
     End Sub
 
     <Fact>
