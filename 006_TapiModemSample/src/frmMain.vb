@@ -29,7 +29,7 @@ Public Class frmMain
             Combo1.Items.Add(LineName)
         Next i
         ' pre-select the first line
-        Combo1.SelectedIndex = 0
+        If Combo1.Items.Count > 0 Then Combo1.SelectedIndex = 0
         ' Item 0 of cboLineID is "Line In Out", so the Get line ID button asks for WaveInOut until
         ' the user picks another item.
         cboLineID.SelectedIndex = 0
@@ -40,18 +40,25 @@ Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' Set when cmdOff_Click has shut TAPI down, so that cmdOn_Click initializes it again before it
+    ''' opens a line.
+    ''' </summary>
+    Dim bTapiShutdown As Boolean
+
     Private Sub cmdOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOn.Click
         ' LineIndex is set from the selection before the open, and it stays set for the later line
         ' calls.
         AxcTapi1.LineIndex = Combo1.SelectedIndex
         Dim retVal As Long
+        If bTapiShutdown AndAlso AxcTapi1.LineInitialize() = 0 Then bTapiShutdown = False
         ' This opens the line with owner privilege and automated voice media mode. The failure
         ' text suggests data modem mode because some lines reject this one.
         retVal = AxcTapi1.LineOpen(TAPI_Modem.LINECALLPRIVILEGE.LINECALLPRIVILEGE_OWNER, TAPI_Modem.LINEMEDIAMODE.LINEMEDIAMODE_AUTOMATEDVOICE)
         If retVal <> 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & ":Error open:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(retVal) & ") Try to open with LINEMEDIAMODE_DATAMODEM parameter." & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & ":Error open:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(retVal) & ") Try to open with LINEMEDIAMODE_DATAMODEM parameter." & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & ":LineOpen " & Combo1.Items(Combo1.SelectedIndex) & " success." & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & ":LineOpen " & Combo1.Text & " success." & vbNewLine
         End If
 
     End Sub
@@ -61,17 +68,18 @@ Public Class frmMain
         Dim retVal As Long
         retVal = AxcTapi1.LineClose()
         If retVal <> 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & ":LineClose Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & ":LineClose Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & ":Close " & Combo1.Items(Combo1.SelectedIndex) & " is success." & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & ":Close " & Combo1.Text & " is success." & vbNewLine
         End If
         ' Shutdown runs even when LineClose fails, so the TAPI session from LineInitialize is
-        ' released either way.
+        ' released either way. The next ON click initializes it again.
         retVal = AxcTapi1.LineShutdown()
         If retVal <> 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & ":LineShutdown Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & ":LineShutdown Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & ":Shutdown " & Combo1.Items(Combo1.SelectedIndex) & " is success." & vbNewLine
+            bTapiShutdown = True
+            txtResults.Text = txtResults.Text & CStr(Now) & ":Shutdown " & Combo1.Text & " is success." & vbNewLine
         End If
 
     End Sub
@@ -131,7 +139,7 @@ Public Class frmMain
         ' Only a negative result counts as an error here. Zero and positive values are logged as
         ' success.
         If retVal < 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & "::LineAnswer Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::LineAnswer Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         Else
             txtResults.Text = txtResults.Text & CStr(Now) & "::LineAnswer:Success." & vbNewLine
         End If
@@ -184,10 +192,9 @@ Public Class frmMain
     Private Sub cmdDial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDial.Click
         Dim retVal As Long
         retVal = AxcTapi1.LineMakeCall(txtPhoneNum.Text)
-        ' A positive result counts as success. This branch replaces the whole log instead of
-        ' appending to it.
+        ' A positive result counts as success.
         If retVal > 0 Then
-            txtResults.Text = "LineMakeCall to " & txtPhoneNum.Text & "  in:" & Combo1.Items(Combo1.SelectedIndex) & vbNewLine
+            txtResults.Text = txtResults.Text & "LineMakeCall to " & txtPhoneNum.Text & "  in:" & Combo1.Text & vbNewLine
         Else
             txtResults.Text = txtResults.Text & CStr(Now) & "::Make a call to : " & txtPhoneNum.Text & " error (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         End If
@@ -198,7 +205,7 @@ Public Class frmMain
         Dim retVal As Long
         retVal = AxcTapi1.LineGenerateDigits(txtDigitsToGenerate.Text)
         If retVal <> 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & "::Generate Digits Error:" & Combo1.Items(Combo1.SelectedIndex) & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::Generate Digits Error:" & Combo1.Text & " (" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         Else
             txtResults.Text = txtResults.Text & CStr(Now) & "::Generate Digits " & txtDigitsToGenerate.Text & " is success." & vbNewLine
         End If
@@ -262,9 +269,9 @@ Public Class frmMain
         Dim retVal As Long
         retVal = AxcTapi1.PhoneOpen()
         If retVal <> 0 Then
-            txtResults.Text = txtResults.Text & CStr(Now) & "::Cannot open " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device(" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::Cannot open " & Combo1.Text & " as a phone device(" & AxcTapi1.GetTapiStrError(retVal) & ")" & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & "::Open " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device success." & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::Open " & Combo1.Text & " as a phone device success." & vbNewLine
         End If
 
     End Sub
@@ -276,7 +283,7 @@ Public Class frmMain
         If retVal <> 0 Then
             txtResults.Text = txtResults.Text & AxcTapi1.GetTapiStrError(retVal) & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & "::Close " & Combo1.Items(Combo1.SelectedIndex) & " as a phone device" & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::Close " & Combo1.Text & " as a phone device" & vbNewLine
         End If
     End Sub
 
@@ -288,7 +295,7 @@ Public Class frmMain
         If RetValue <> 0 Then
             txtResults.Text = txtResults.Text & CStr(Now) & "::Error PhoneSetHookSwitch:" & AxcTapi1.GetTapiStrError(RetValue) & vbNewLine
         Else
-            txtResults.Text = txtResults.Text & CStr(Now) & "::PhoneSetHookSwitch " & Combo1.Items(Combo1.SelectedIndex) & vbNewLine
+            txtResults.Text = txtResults.Text & CStr(Now) & "::PhoneSetHookSwitch " & Combo1.Text & vbNewLine
         End If
     End Sub
 

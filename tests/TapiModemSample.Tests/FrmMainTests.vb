@@ -25,6 +25,14 @@ Public Class FrmMainTests
         Assert.Equal(New Object() {"Stand-in Voice Modem", "Stand-in Data Modem"}, lines.Items.Cast(Of Object)().ToArray())
         Assert.Equal(0, lines.SelectedIndex)
         Assert.Equal(0, Find(Of ComboBox)(form, "cboLineID").SelectedIndex)
+        Environment.SetEnvironmentVariable("TAPI_LINES", "0")
+        Using noLines As New Tapi_Modem_Sample.frmMain()
+            noLines.Show()
+            Assert.Equal(-1, Find(Of ComboBox)(noLines, "Combo1").SelectedIndex)
+            Assert.Equal(0, Find(Of ComboBox)(noLines, "cboLineID").SelectedIndex)
+            Click(noLines, "cmdOn")
+            Assert.Contains(":Error open: (LINEERR_BADDEVICEID", Log(noLines))
+        End Using
     End Sub
 
     <Fact>
@@ -39,6 +47,8 @@ Public Class FrmMainTests
         Click(form, "cmdOff")
         Assert.Contains("LineClose Error:Stand-in Voice Modem (LINEERR_INVALLINEHANDLE", Log(form))
         Assert.Contains("LineShutdown Error:Stand-in Voice Modem (LINEERR_UNINITIALIZED", Log(form))
+        Click(form, "cmdOn")
+        Assert.True(Tapi(form).IsLineOpen())
     End Sub
 
     <Fact>
@@ -79,7 +89,7 @@ Public Class FrmMainTests
     <Fact>
     Public Sub MakeCallDialsConnectsAndCompletesTheRequest()
         Connect(form)
-        Assert.StartsWith("LineMakeCall to 5550100  in:Stand-in Voice Modem", Log(form))
+        Assert.Contains("LineOpen Stand-in Voice Modem success." & vbNewLine & "LineMakeCall to 5550100  in:Stand-in Voice Modem", Log(form))
         Assert.Contains(":Dialing '5550100' in line index:0", Log(form))
         Assert.True(WaitFor(form, "0 From process number10"))
         Assert.True(Tapi(form).LineIsConnected())
