@@ -10,7 +10,7 @@ namespace TAPI_Modem
     /// </summary>
     [ComImport]
     [Guid("1233A467-84A5-4567-9768-6B3EFBF27577")]
-    [TypeLibType((short) 4304)]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _cTapi
     {
         /// <summary>
@@ -246,7 +246,7 @@ namespace TAPI_Modem
     [Guid("6EB7780E-2459-4346-B7A8-C510A1C3FEDE")]
     [ComSourceInterfaces("TAPI_Modem.__cTapi\0\0")]
     [ClassInterface(ClassInterfaceType.None)]
-    [TypeLibType((short) 32)]
+    [TypeLibType(TypeLibTypeFlags.FControl)]
     [ComImport]
     public class cTapiClass : _cTapi, cTapi, __cTapi_Event
     {
