@@ -99,8 +99,7 @@ namespace AxTAPI_Modem
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("lineUnhold", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.lineUnhold();
-			return __retVal;
+			return ocx.lineUnhold();
 		}
 		/// <summary>
 		/// The X overloads take raw ints for flags that the typed overloads take as enums. This
@@ -110,99 +109,85 @@ namespace AxTAPI_Modem
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineHandoffX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineHandoffX(lpszFileName, dwMediaMode);
-			return __retVal;
+			return ocx.LineHandoffX(lpszFileName, dwMediaMode);
 		}
 		public virtual int LineHandoff(string lpszFileName, TAPI_Modem.LINEMEDIAMODE dwMediaMode)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineHandoff", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineHandoff(lpszFileName, dwMediaMode);
-			return __retVal;
+			return ocx.LineHandoff(lpszFileName, dwMediaMode);
 		}
 		public virtual int PhoneInitialize()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneInitialize", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneInitialize();
-			return __retVal;
+			return ocx.PhoneInitialize();
 		}
 		public virtual int NumOfPhones()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("NumOfPhones", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.NumOfPhones();
-			return __retVal;
+			return ocx.NumOfPhones();
 		}
 		public virtual int PhoneOpen()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneOpen", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneOpen();
-			return __retVal;
+			return ocx.PhoneOpen();
 		}
 		public virtual int PhoneClose()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneClose", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneClose();
-			return __retVal;
+			return ocx.PhoneClose();
 		}
 		public virtual bool IsPhoneOpen()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("IsPhoneOpen", AxHost.ActiveXInvokeKind.MethodInvoke);
-			bool __retVal = ocx.IsPhoneOpen();
-			return __retVal;
+			return ocx.IsPhoneOpen();
 		}
 		public virtual int PhoneShutdown()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneShutdown", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneShutdown();
-			return __retVal;
+			return ocx.PhoneShutdown();
 		}
 		public virtual int PhoneSetHookSwitchX(int dwHookSwitchDevs, int dwHookSwitchMode)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneSetHookSwitchX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneSetHookSwitchX(dwHookSwitchDevs, dwHookSwitchMode);
-			return __retVal;
+			return ocx.PhoneSetHookSwitchX(dwHookSwitchDevs, dwHookSwitchMode);
 		}
 		public virtual int PhoneSetHookSwitch(TAPI_Modem.PHONEHOOKSWITCHDEV dwHookSwitchDevs, TAPI_Modem.PHONEHOOKSWITCHMODE dwHookSwitchMode)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("PhoneSetHookSwitch", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.PhoneSetHookSwitch(dwHookSwitchDevs, dwHookSwitchMode);
-			return __retVal;
+			return ocx.PhoneSetHookSwitch(dwHookSwitchDevs, dwHookSwitchMode);
 		}
 		public virtual bool CloseOpenedHandle(int lHandle)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("CloseOpenedHandle", AxHost.ActiveXInvokeKind.MethodInvoke);
-			bool __retVal = ocx.CloseOpenedHandle(lHandle);
-			return __retVal;
+			return ocx.CloseOpenedHandle(lHandle);
 		}
 		public virtual string GetTapiStrError(int errorNumber)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("GetTapiStrError", AxHost.ActiveXInvokeKind.MethodInvoke);
-			string __retVal = ocx.GetTapiStrError(errorNumber);
-			return __retVal;
+			return ocx.GetTapiStrError(errorNumber);
 		}
 		public virtual string GetCountryCode()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("GetCountryCode", AxHost.ActiveXInvokeKind.MethodInvoke);
-			string __retVal = ocx.GetCountryCode();
-			return __retVal;
+			return ocx.GetCountryCode();
 		}
 		public virtual string GetCityCode()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("GetCityCode", AxHost.ActiveXInvokeKind.MethodInvoke);
-			string __retVal = ocx.GetCityCode();
-			return __retVal;
+			return ocx.GetCityCode();
 		}
 		/// <summary>
 		/// Calls the interop Init through reflection with an empty-string key rather than through a
@@ -218,113 +203,97 @@ namespace AxTAPI_Modem
 			Object[] args = new Object[] {""};
 			Type myType = typeof(TAPI_Modem._cTapi);
 			MethodInfo initMethod = myType.GetMethod("Init");
-			int __retVal = (int)initMethod.Invoke(ocx, args);
-			return __retVal;
+			return (int)initMethod.Invoke(ocx, args);
 		}
 		public virtual int Init(string sKey)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("Init", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.Init(sKey);
-			return __retVal;
+			return ocx.Init(sKey);
 		}
 		public virtual int DeInit()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("DeInit", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.DeInit();
-			return __retVal;
+			return ocx.DeInit();
 		}
 		public virtual int NumOfLines()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("NumOfLines", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.NumOfLines();
-			return __retVal;
+			return ocx.NumOfLines();
 		}
 		public virtual int LineInitialize()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineInitialize", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineInitialize();
-			return __retVal;
+			return ocx.LineInitialize();
 		}
 		public virtual int LineDrop()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineDrop", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineDrop();
-			return __retVal;
+			return ocx.LineDrop();
 		}
 		public virtual int LineAnswer()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineAnswer", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineAnswer();
-			return __retVal;
+			return ocx.LineAnswer();
 		}
 		public virtual int LineMakeCall(string number)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineMakeCall", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineMakeCall(number);
-			return __retVal;
+			return ocx.LineMakeCall(number);
 		}
 		public virtual int LineOpenX(int callPrivilege, int mediaMode)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineOpenX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineOpenX(callPrivilege, mediaMode);
-			return __retVal;
+			return ocx.LineOpenX(callPrivilege, mediaMode);
 		}
 		public virtual int LineOpen(TAPI_Modem.LINECALLPRIVILEGE callPrivilege, TAPI_Modem.LINEMEDIAMODE mediaMode)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineOpen", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineOpen(callPrivilege, mediaMode);
-			return __retVal;
+			return ocx.LineOpen(callPrivilege, mediaMode);
 		}
 		public virtual int LineGenerateDigits(string digits)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineGenerateDigits", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineGenerateDigits(digits);
-			return __retVal;
+			return ocx.LineGenerateDigits(digits);
 		}
 		public virtual int LineShutdown()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineShutdown", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineShutdown();
-			return __retVal;
+			return ocx.LineShutdown();
 		}
 		public virtual int LineClose()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineClose", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineClose();
-			return __retVal;
+			return ocx.LineClose();
 		}
 		public virtual string LineTranslateDialog()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineTranslateDialog", AxHost.ActiveXInvokeKind.MethodInvoke);
-			string __retVal = ocx.LineTranslateDialog();
-			return __retVal;
+			return ocx.LineTranslateDialog();
 		}
 		public virtual int LineConfigDialog(int lineIndex)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineConfigDialog", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineConfigDialog(lineIndex);
-			return __retVal;
+			return ocx.LineConfigDialog(lineIndex);
 		}
 		public virtual int LineMonitorDigits(bool status)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineMonitorDigits", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineMonitorDigits(status);
-			return __retVal;
+			return ocx.LineMonitorDigits(status);
 		}
 		/// <summary>
 		/// Each ref flag is both passed in and written back by the control, so callers must assign
@@ -334,8 +303,7 @@ namespace AxTAPI_Modem
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetailsTypes", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineGetDevDetailsTypes(ref mediaUnknown, ref mediaInteractivevoice, ref mediaAutomatedvoice, ref mediaDatamodem, ref mediaG3fax, ref tapiCapability);
-			return __retVal;
+			return ocx.LineGetDevDetailsTypes(ref mediaUnknown, ref mediaInteractivevoice, ref mediaAutomatedvoice, ref mediaDatamodem, ref mediaG3fax, ref tapiCapability);
 		}
 		/// <summary>
 		/// deviceName is passed by ref so the control can replace the string; the caller's variable
@@ -345,78 +313,67 @@ namespace AxTAPI_Modem
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetailsProps", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineGetDevDetailsProps(ref deviceName, ref maxRate, ref voice, ref monitorDigits, ref generateDigits);
-			return __retVal;
+			return ocx.LineGetDevDetailsProps(ref deviceName, ref maxRate, ref voice, ref monitorDigits, ref generateDigits);
 		}
 		public virtual int LineGetDevDetails(ref TAPI_Modem.LineDevCap deviceType)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetails", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineGetDevDetails(ref deviceType);
-			return __retVal;
+			return ocx.LineGetDevDetails(ref deviceType);
 		}
 		public virtual int lineGetIDX(int lDeviceClass)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("lineGetIDX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.lineGetIDX(lDeviceClass);
-			return __retVal;
+			return ocx.lineGetIDX(lDeviceClass);
 		}
 		public virtual int lineGetID(TAPI_Modem.DEVICECLASS lDeviceClass)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("lineGetID", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.lineGetID(lDeviceClass);
-			return __retVal;
+			return ocx.lineGetID(lDeviceClass);
 		}
 		public virtual bool IsLineOpen()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("IsLineOpen", AxHost.ActiveXInvokeKind.MethodInvoke);
-			bool __retVal = ocx.IsLineOpen();
-			return __retVal;
+			return ocx.IsLineOpen();
 		}
 		public virtual bool LineIsConnected()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineIsConnected", AxHost.ActiveXInvokeKind.MethodInvoke);
-			bool __retVal = ocx.LineIsConnected();
-			return __retVal;
+			return ocx.LineIsConnected();
 		}
 		public virtual int LineSetTerminalX(int dwSelect, int dwTerminalModes)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineSetTerminalX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineSetTerminalX(dwSelect, dwTerminalModes);
-			return __retVal;
+			return ocx.LineSetTerminalX(dwSelect, dwTerminalModes);
 		}
 		public virtual int LineSetTerminal(TAPI_Modem.LINECALLSELECT dwSelect, TAPI_Modem.LINETERMMODE dwTerminalModes)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineSetTerminal", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineSetTerminal(dwSelect, dwTerminalModes);
-			return __retVal;
+			return ocx.LineSetTerminal(dwSelect, dwTerminalModes);
 		}
 		public virtual int LineSetCallPrivilegeX(int callPrivilege)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineSetCallPrivilegeX", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineSetCallPrivilegeX(callPrivilege);
-			return __retVal;
+			return ocx.LineSetCallPrivilegeX(callPrivilege);
 		}
 		public virtual int LineSetCallPrivilege(TAPI_Modem.LINECALLPRIVILEGE callPrivilege)
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("LineSetCallPrivilege", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.LineSetCallPrivilege(callPrivilege);
-			return __retVal;
+			return ocx.LineSetCallPrivilege(callPrivilege);
 		}
 		public virtual int lineHold()
 		{
 			if( ocx == null )
 				throw new AxHost.InvalidActiveXStateException("lineHold", AxHost.ActiveXInvokeKind.MethodInvoke);
-			int __retVal = ocx.lineHold();
-			return __retVal;
+			return ocx.lineHold();
 		}
 	
 
