@@ -912,12 +912,10 @@ namespace AxTAPI_Modem
             // GetMethod("Init") must find exactly one method with this name on the interface. If
             // the interface had more than one Init, this call would throw AmbiguousMatchException.
             mi = t.GetMethod("Init");
-            int result;
             // Reflection wraps anything the control throws in a TargetInvocationException. The
             // returned object is unboxed straight to int, so the control must return a 4-byte
             // integer.
-            result = ((int)(mi.Invoke(this.ocx, paramsArray)));
-            return result;
+            return ((int)(mi.Invoke(this.ocx, paramsArray)));
         }
         /// <summary>
         ///Method Init

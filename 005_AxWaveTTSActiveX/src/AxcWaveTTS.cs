@@ -20,7 +20,7 @@ namespace AxWaveTTS_ActiveX
 		// reference to Com object
 		private WaveTTS_ActiveX._cWaveTTS ocx = null;
 
-		// object implementing UCOMIPoint to receive ActiveX events
+		// object implementing __cWaveTTS to receive ActiveX events
 		private AxcWaveTTSEventMulticaster eventMulticaster = null;
 
 		// cookie returned from UCOMIConnectionPoint.Advise
@@ -124,7 +124,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Rate", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Rate = (int)value;
+				this.ocx.Voice_Rate = value;
 			}
 		}
 
@@ -145,7 +145,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Volume", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Volume = (int)value;
+				this.ocx.Voice_Volume = value;
 			}
 		}
 
@@ -162,7 +162,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Flags", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Flags = (WaveTTS_ActiveX.TTSFlags)value;
+				this.ocx.Voice_Flags = value;
 			}
 		}
 
@@ -175,7 +175,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Index", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Index = (int)value;
+				this.ocx.Voice_Index = value;
 			}
 		}
 
@@ -188,7 +188,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Format", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Format = (WaveTTS_ActiveX.VoiceFormats)value;
+				this.ocx.Voice_Format = value;
 			}
 		}
 
@@ -201,7 +201,7 @@ namespace AxWaveTTS_ActiveX
 				{
 					throw new AxHost.InvalidActiveXStateException("Voice_Output", AxHost.ActiveXInvokeKind.PropertySet);
 				}
-				this.ocx.Voice_Output = (int)value;
+				this.ocx.Voice_Output = value;
 			}
 		}
 
@@ -328,8 +328,7 @@ namespace AxWaveTTS_ActiveX
 			m = T.GetMethod("SpeakToWaveFile");
 			// The unboxing cast assumes the COM method returns an int; any other return type
 			// throws InvalidCastException.
-			int tempResult = (int)m.Invoke(this.ocx, p); 
-			return tempResult;
+			return (int)m.Invoke(this.ocx, p);
 		}
 
 		/// <summary>
@@ -357,8 +356,7 @@ namespace AxWaveTTS_ActiveX
 			System.Reflection.MethodInfo m;
 			T = typeof(WaveTTS_ActiveX._cWaveTTS);
 			m = T.GetMethod("SpeakPause");
-			int tempResult = (int)m.Invoke(this.ocx, p); 
-			return tempResult;
+			return (int)m.Invoke(this.ocx, p);
 		}
 
 		public virtual int SpeakPause(ref bool bVal)
@@ -436,8 +434,7 @@ namespace AxWaveTTS_ActiveX
 			System.Reflection.MethodInfo m;
 			T = typeof(WaveTTS_ActiveX._cWaveTTS);
 			m = T.GetMethod("Init");
-			int tempResult = (int)m.Invoke(this.ocx, p); 
-			return tempResult;
+			return (int)m.Invoke(this.ocx, p);
 		}
 
 		public virtual int Init(string sKey)
@@ -527,8 +524,8 @@ namespace AxWaveTTS_ActiveX
 		{
 			__cWaveTTS_WordEvent e = new __cWaveTTS_WordEvent(position, length);
 			parent.RaiseOnWord(parent, e);
-			position = (int)e.position;
-			length = (int)e.length;
+			position = e.position;
+			length = e.length;
 		}
 
 		public virtual void Start()
@@ -551,7 +548,7 @@ namespace AxWaveTTS_ActiveX
 		{
 			__cWaveTTS_ErrorEvent e = new __cWaveTTS_ErrorEvent(lErrNum, sErrDescription);
 			parent.RaiseOnError(parent, e);
-			lErrNum = (int)e.lErrNum;
+			lErrNum = e.lErrNum;
 			sErrDescription = e.sErrDescription;
 		}
 		#endregion
