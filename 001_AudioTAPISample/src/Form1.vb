@@ -369,14 +369,11 @@ Public Class Form1
     ''' TAPI is shut down before either control is deinitialized, and each shutdown runs only if its
     ''' device is open.
     ''' </summary>
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Dim fval As Boolean
-        fval = AxcTapi1.IsLineOpen()
-        If fval = True Then
+    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If AxcTapi1.IsLineOpen() = True Then
             AxcTapi1.LineShutdown()
         End If
-        fval = AxcTapi1.IsPhoneOpen()
-        If fval = True Then
+        If AxcTapi1.IsPhoneOpen() = True Then
             AxcTapi1.PhoneShutdown()
         End If
         AxcTapi1.DeInit()
@@ -432,11 +429,9 @@ Public Class Form1
             txtResults.Text = txtResults.Text & Now & ": MeterIn=True." & vbCrLf
         End If
 
-        Dim nval As Long
-        nval = 0
         ' Pre-screen state is re-applied from the check box before each recording.
         If chkPreScreen.Checked Then
-            AxcWave1.PreScreenOpen(WaveFormat_PCM, nval)
+            AxcWave1.PreScreenOpen(WaveFormat_PCM, 0)
             txtResults.Text = txtResults.Text & Now & ": PreScreenOpen." & vbCrLf
         Else
             AxcWave1.PreScreenClose()

@@ -9,12 +9,12 @@ Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Use a VB6 trial license for evaluate purpose
         AxcTapi1.Init("Trial Mode.")
-        Dim LineNumber As Long
+        Dim retVal As Long
         Dim TmpLineCap As TAPI_Modem.LineDevCap = New TAPI_Modem.LineDevCap
-        LineNumber = AxcTapi1.LineInitialize
+        retVal = AxcTapi1.LineInitialize
         ' A nonzero result stops the load, so no lines are listed and no selection is made.
-        If LineNumber <> 0 Then
-            MsgBox("Cannot Init Tapi:" & (AxcTapi1.GetTapiStrError(LineNumber)))
+        If retVal <> 0 Then
+            MsgBox("Cannot Init Tapi:" & (AxcTapi1.GetTapiStrError(retVal)))
             Exit Sub
         End If
         Dim i As Long = 0
